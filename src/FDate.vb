@@ -1,0 +1,3 @@
+Public Class FDate
+
+End Class

@@ -1,0 +1,76 @@
+Imports System.IO
+Imports System.Reflection
+Imports GarlaRenHost
+Imports TORTERIO.XMLStructure
+
+''' <summary>Runs the plug-in as the example host does, and answers the modal windows it opens.</summary>
+Friend Module TestHost
+
+    ''' <summary>A new database from schema.sql, registered and signed in as the host does it.</summary>
+    Friend Function NewDatabase(Optional sql As String = "") As TORTERIODataSource
+        Dim ds As TORTERIODataSource = Host.OpenDatabase(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".db"))
+        Host.SignIn()
+        If sql <> "" Then ds.ExcecuteNonQuery(sql)
+        Return ds
+    End Function
+
+    Friend Function ShowPlugIn() As Form
+        Dim container As Form = Host.CreateContainer()
+        container.Show()
+        Application.DoEvents()
+        Return container
+    End Function
+
+    Friend Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Friend Function Grid(container As Form) As DataGridView
+        Return Find(Of TORTERIO.DataVisualizer)(container, "dvMail").MainGrid
+    End Function
+
+    Friend Function Column(Of T)(rows As DataGridView, name As String) As List(Of T)
+        Return rows.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CType(r.Cells(name).Value, T)).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and hands each modal window it opens to the next reply, which must close it;
+    ''' returns the windows' texts: a message box's message, else the window's caption.
+    ''' </summary>
+    Friend Function Answering(action As Action, ParamArray replies() As Action(Of Form)) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim known As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub(sender, e)
+                                   Dim opened As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f))
+                                   If opened Is Nothing Then Return
+                                   known.Add(opened)
+                                   Dim message As FieldInfo = opened.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   texts.Add(If(message Is Nothing, opened.Text, CStr(message.GetValue(opened))))
+                                   timer.Stop()
+                                   If texts.Count <= replies.Length Then replies(texts.Count - 1)(opened) Else opened.DialogResult = DialogResult.Cancel
+                                   timer.Start()
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    Friend ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
+    Friend ReadOnly No As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
+    Friend ReadOnly OK As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
+
+    ''' <summary>Lets the grid filter box's timer run.</summary>
+    Friend Sub Wait(milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+End Module
