@@ -248,7 +248,8 @@ Public Class RKVViewMailPlugin
         If m_MailTable IsNot Nothing Then
 
             Try
-
+                ' Commits the pending edit of the grid's current row, so that it counts as Modified.
+                BindingContext(m_MailTable).EndCurrentEdit()
 
                 ' Only rows in the Modified state are written. If one update throws, AcceptChanges
                 ' is skipped, so rows already written stay Modified and are sent again on the next
@@ -495,6 +496,9 @@ Public Class RKVViewMailPlugin
         Next
 
         My.Settings.ColWidths = Colstring
+        ' Mono saves a user setting that was never assigned as empty, which would lose the data
+        ' source's name for the next start.
+        My.Settings.DataSource = My.Settings.DataSource
         My.Settings.Save()
     End Sub
 
