@@ -1,5 +1,7 @@
 ' Stand-ins for the host's controls and helpers in the TORTERIO namespace: the error display, the
 ' data visualizer (a grid with a column tree), the grid classes, the grid filter box and the theme.
+Imports System.Text.RegularExpressions
+
 Public Class LogHandler
     Public Shared Sub ShowError(source As Type, message As String, ex As Exception)
         MsgBox(message, MsgBoxStyle.Critical, source.Name)
@@ -61,7 +63,7 @@ Public Class DataVisualizer
     End Property
 End Class
 
-''' <summary>Shows only the rows of its grid whose text cells hold the typed text, and their count.</summary>
+''' <summary>Shows only the rows of its grid whose shown text columns hold the typed text, and their count.</summary>
 Public Class DataGridFilterBox
     Inherits UserControl
 
@@ -110,16 +112,13 @@ Public Class DataGridFilterBox
     End Property
 
     Private Sub ApplyFilter()
-        Dim text As String = txtFilter.Text.Trim().ToLower()
-        Dim count As Integer = 0
-        m_Datagrid.CurrentCell = Nothing
-        For Each row As DataGridViewRow In m_Datagrid.Rows
-            row.Visible = row.Cells.Cast(Of DataGridViewCell).Any(
-                Function(c) TypeOf c Is DataGridViewTextBoxCell AndAlso c.OwningColumn.Visible AndAlso Not ExcludeColumns.Contains(c.OwningColumn.Name) AndAlso
-                            String.Format("{0}", c.FormattedValue).ToLower().Contains(text))
-            If row.Visible Then count += 1
-        Next
-        If FilterLabel IsNot Nothing Then FilterLabel.Text = If(count = 0, "keine Daten gefunden!", count & " Datensätze gefunden")
+        Dim view As DataView = CType(m_Datagrid.DataSource, DataTable).DefaultView
+        Dim text As String = Regex.Replace(txtFilter.Text.Trim(), "[\[\]*%]", "[$0]").Replace("'", "''")
+        Dim columns = m_Datagrid.Columns.Cast(Of DataGridViewColumn).Where(
+            Function(c) TypeOf c Is DataGridViewTextBoxColumn AndAlso c.Visible AndAlso c.DataPropertyName <> "" AndAlso Not ExcludeColumns.Contains(c.Name))
+        Dim filter As String = If(text = "", "", String.Join(" OR ", columns.Select(Function(c) $"Convert([{c.DataPropertyName}], 'System.String') LIKE '%{text}%'")))
+        If view.RowFilter <> filter Then view.RowFilter = filter
+        If FilterLabel IsNot Nothing Then FilterLabel.Text = If(view.Count = 0, "keine Daten gefunden!", view.Count & " Datensätze gefunden")
     End Sub
 End Class
 

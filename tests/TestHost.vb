@@ -34,11 +34,13 @@ Friend Module TestHost
     End Function
 
     ''' <summary>
-    ''' Runs the action and hands each modal window it opens to the next reply, which must close it;
-    ''' returns the windows' texts: a message box's message, else the window's caption.
+    ''' Runs the action and hands each modal window it opens to the next reply, which must close it
+    ''' (a window past the replies, or whose reply fails, is cancelled); returns the windows' texts: a
+    ''' message box's message, else the window's caption.
     ''' </summary>
     Friend Function Answering(action As Action, ParamArray replies() As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
+        Dim failure As Exception = Nothing
         Dim known As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub(sender, e)
@@ -48,7 +50,12 @@ Friend Module TestHost
                                    Dim message As FieldInfo = opened.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                    texts.Add(If(message Is Nothing, opened.Text, CStr(message.GetValue(opened))))
                                    timer.Stop()
-                                   If texts.Count <= replies.Length Then replies(texts.Count - 1)(opened) Else opened.DialogResult = DialogResult.Cancel
+                                   Try
+                                       replies(texts.Count - 1)(opened)
+                                   Catch ex As Exception
+                                       failure = If(failure, ex)
+                                       opened.DialogResult = DialogResult.Cancel
+                                   End Try
                                    timer.Start()
                                End Sub
         timer.Start()
@@ -57,6 +64,7 @@ Friend Module TestHost
         Finally
             timer.Dispose()
         End Try
+        If failure IsNot Nothing Then Throw New Exception("A reply failed: " & String.Join(" / ", texts), failure)
         Return texts
     End Function
 
