@@ -22,6 +22,8 @@ Public Class FAutoSend
 
     Private Sub SaveData()
         Try
+            ' Commits the pending edit of the grid's current row, so that GetChanges holds it.
+            BindingContext(Me.dgvEvMap.DataSource).EndCurrentEdit()
             If DirectCast(Me.dgvEvMap.DataSource, DataTable).GetChanges IsNot Nothing Then
                 ' Only changed rows are written; an error stops the loop, and earlier updates stay
                 ' stored.

@@ -172,6 +172,8 @@ Public Class FVertretung
     Private Sub Speichern()
         Try
             Dim changed As Boolean = False
+            ' Commits the pending edit of the grid's current row, so that it counts as Modified.
+            BindingContext(m_dt).EndCurrentEdit()
             For Each row As DataRow In m_dt.Rows
                 ' Only edited rows are written. New rules come from InsertEmailVertretung and
                 ' deletions go straight to DeleteEmailVertretung, so neither shows up here.

@@ -17,23 +17,18 @@ Public Class DialogTests
                   Sub(f)
                       Dim map As DataGridView = Find(Of DataGridView)(f, "dgvEvMap")
                       listed.AddRange(map.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("colBer").Value}/{r.Cells("colSubBer").Value}/{r.Cells("colAutoSend").Value}"))
-                      For Each i In {1, 0}
-                          map.CurrentCell = map.Rows(i).Cells("colAutoSend")
-                          map.BeginEdit(True)
-                          CType(map.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = (i = 0)
-                          map.EndEdit()
-                      Next
-                      Find(Of Button)(f, "cmdSave").PerformClick()
+                      ClickCell(map, 0, "colAutoSend")
+                      Press(f, "cmdSave")
                   End Sub)
         Assert.Equal({"Brandschutz/Pruefung/False", "Vertrag/Kuendigung/True", "Aufzugsmanagement/wartung/False"}, listed)
-        Assert.Equal("1,1|2,0|3,0", Rows(ds, "SELECT ID, AutoSend FROM T_PM_EVROOT_MAP ORDER BY ID"))
+        Assert.Equal("1,1|2,1|3,0", Rows(ds, "SELECT ID, AutoSend FROM T_PM_EVROOT_MAP ORDER BY ID"))
 
         Answering(Sub() autoSend.PerformClick(),
                   Sub(f)
-                      Find(Of DataGridView)(f, "dgvEvMap").Rows(2).Cells("colAutoSend").Value = True
-                      Find(Of Button)(f, "cmdCancel").PerformClick()
+                      ClickCell(Find(Of DataGridView)(f, "dgvEvMap"), 1, "colAutoSend")
+                      Press(f, "cmdCancel")
                   End Sub)
-        Assert.Equal("1,1|2,0|3,0", Rows(ds, "SELECT ID, AutoSend FROM T_PM_EVROOT_MAP ORDER BY ID"))
+        Assert.Equal("1,1|2,1|3,0", Rows(ds, "SELECT ID, AutoSend FROM T_PM_EVROOT_MAP ORDER BY ID"))
         container.Close()
     End Sub
 
@@ -104,28 +99,25 @@ Public Class DialogTests
         Answering(Sub() Find(Of Button)(container, "cmdVertretung").PerformClick(),
                   Sub(f)
                       Dim deputies As DataGridView = Find(Of DataGridView)(f, "dgVertretung")
-                      Dim showAll As CheckBox = Find(Of CheckBox)(f, "chkShowAlle")
                       texts.Add(deputies.Rows.Count & "," & Find(Of Button)(f, "cmdSave").Enabled)
-                      showAll.Checked = True
+                      ClickCell(deputies, 0, "colVertretungsgrund")
+                      deputies.BeginEdit(True)
+                      deputies.EditingControl.Text = "Krank"
+                      Find(Of TextBox)(f, "tbVertretungsgrund").Focus()
+                      texts.AddRange(Answering(Sub() Press(f, "cmdSave"), OK))
+
+                      Find(Of CheckBox)(f, "chkShowAlle").Checked = True
                       texts.Add(deputies.Rows.Count.ToString())
                       Find(Of TextBox)(f, "txtFilter").Text = "kur"
                       Wait(400)
                       texts.Add(deputies.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible) & " " & Find(Of Label)(f, "lbAnzahl").Text)
                       Find(Of TextBox)(f, "txtFilter").Text = ""
                       Wait(400)
-
-                      deputies.CurrentCell = deputies.Rows(0).Cells("colVertretungsgrund")
-                      deputies.BeginEdit(True)
-                      deputies.EditingControl.Text = "Krank"
-                      deputies.EndEdit()
-                      texts.AddRange(Answering(Sub() Find(Of Button)(f, "cmdSave").PerformClick(), OK))
-                      Dim deleteCell As DataGridViewCell = deputies.Rows(2).Cells("colDelete")
-                      texts.AddRange(Answering(Sub() deputies.GetType().GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                                                   Invoke(deputies, {New DataGridViewCellEventArgs(deleteCell.ColumnIndex, 2)}), Yes))
+                      texts.AddRange(Answering(Sub() ClickCell(deputies, 2, "colDelete"), Yes))
                       deputies.Rows(0).Cells("colVertretungsgrund").Value = "Urlaub"
                       texts.AddRange(Answering(Sub() Find(Of Button)(f, "cmdClose").PerformClick(), No))
                   End Sub)
-        Assert.Equal({"1,False", "3", "1 1 Datensätze gefunden", "Das Speichern der Änderungen war efolgreich",
+        Assert.Equal({"1,False", "Das Speichern der Änderungen war efolgreich", "3", "1 1 Datensätze gefunden",
                       "Wollen Sie den Eintrag wirklich löschen?", "Daten wurden noch nicht gespeichert." & vbNewLine & "Wollen Sie die Daten vorher speichern?"}, texts)
         Assert.Equal("1,Krank,1|2,Kur,", Rows(ds, "SELECT AutoUID, GrundVertretung, ChUID FROM T_PM_EMAIL_SUBSTITUTE ORDER BY AutoUID"))
         container.Close()

@@ -72,6 +72,22 @@ Friend Module TestHost
     Friend ReadOnly No As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
     Friend ReadOnly OK As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
 
+    ''' <summary>Clicks the content of a grid cell, as the mouse does.</summary>
+    Friend Sub ClickCell(grid As DataGridView, row As Integer, column As String)
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
+    End Sub
+
+    ''' <summary>Clicks a button, which takes the focus first, as the mouse does.</summary>
+    Friend Sub Press(parent As Control, name As String)
+        Dim button As Button = Find(Of Button)(parent, name)
+        button.Focus()
+        Application.DoEvents()
+        button.PerformClick()
+    End Sub
+
     ''' <summary>Lets the grid filter box's timer run.</summary>
     Friend Sub Wait(milliseconds As Integer)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
