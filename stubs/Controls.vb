@@ -34,7 +34,10 @@ Public Class DataVisualizer
         Controls.Add(MainGrid)
         Controls.Add(CategoryTree)
         MainGrid.ContextMenuStrip = MainGridMenu
-        AddHandler CategoryTree.AfterCheck, Sub(sender, e) CType(e.Node.Tag, DataGridViewColumn).Visible = e.Node.Checked
+        AddHandler CategoryTree.AfterCheck, Sub(sender, e)
+                                                Dim column As DataGridViewColumn = TryCast(e.Node.Tag, DataGridViewColumn)
+                                                If column IsNot Nothing Then column.Visible = e.Node.Checked
+                                            End Sub
     End Sub
 
     Public Property IsReadOnly As Boolean

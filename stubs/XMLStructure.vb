@@ -23,8 +23,11 @@ Namespace XMLStructure
         Private ReadOnly m_Connection As SqliteConnection
         Private Shared ReadOnly DateParts As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"year", "%Y"}, {"month", "%m"}, {"day", "%d"}}
 
-        Public Sub New(fileName As String)
+        Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(ConvertDate103))
+        End Sub
+
+        Public Sub New(fileName As String)
             m_Connection = New SqliteConnection("Data Source=" & fileName)
             m_Connection.Open()
         End Sub
