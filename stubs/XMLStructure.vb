@@ -101,8 +101,11 @@ Namespace XMLStructure
                                                        "d.M.yyyy H:mm:ss", "d.M.yyyy", "d/M/yyyy H:mm:ss", "d/M/yyyy"}
 
         Public Overrides Function Invoke(args() As Object) As Object
-            If args(0) Is Nothing OrElse IsDBNull(args(0)) Then Return DBNull.Value
-            Return Date.ParseExact(args(0).ToString().Trim(), Formats, CultureInfo.InvariantCulture, DateTimeStyles.None).ToString("yyyy-MM-dd")
+            If IsDBNull(args(0)) Then Return DBNull.Value
+            Dim value As Date
+            If Date.TryParseExact(args(0).ToString().Trim(), Formats, CultureInfo.InvariantCulture, DateTimeStyles.None, value) Then Return value.ToString("yyyy-MM-dd")
+            ' SQLite takes an error as the returned exception; one thrown through it would leave it locked.
+            Return New FormatException("Conversion failed when converting date and/or time from character string.")
         End Function
     End Class
 

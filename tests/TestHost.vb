@@ -14,7 +14,22 @@ Friend Module TestHost
         Return ds
     End Function
 
+    Private m_Answering As Integer
+
+    ''' <summary>
+    ''' Shows the plug-in in its container. While no Answering call runs, a modal window that opens (an
+    ''' error message) is cancelled and its text logged, so that a failing test ends instead of waiting.
+    ''' </summary>
     Friend Function ShowPlugIn() As Form
+        Dim guard As New Timer With {.Interval = 200}
+        AddHandler guard.Tick, Sub(sender, e)
+                                   If m_Answering > 0 Then Return
+                                   For Each window As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+                                       Console.WriteLine("Unexpected window: " & TextOf(window))
+                                       window.DialogResult = DialogResult.Cancel
+                                   Next
+                               End Sub
+        guard.Start()
         Dim container As Form = Host.CreateContainer()
         container.Show()
         Application.DoEvents()
@@ -35,8 +50,7 @@ Friend Module TestHost
 
     ''' <summary>
     ''' Runs the action and hands each modal window it opens to the next reply, which must close it
-    ''' (a window past the replies, or whose reply fails, is cancelled); returns the windows' texts: a
-    ''' message box's message, else the window's caption.
+    ''' (a window past the replies, or whose reply fails, is cancelled); returns the windows' texts.
     ''' </summary>
     Friend Function Answering(action As Action, ParamArray replies() As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
@@ -47,8 +61,7 @@ Friend Module TestHost
                                    Dim opened As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not known.Contains(f))
                                    If opened Is Nothing Then Return
                                    known.Add(opened)
-                                   Dim message As FieldInfo = opened.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                   texts.Add(If(message Is Nothing, opened.Text, CStr(message.GetValue(opened))))
+                                   texts.Add(TextOf(opened))
                                    timer.Stop()
                                    Try
                                        replies(texts.Count - 1)(opened)
@@ -59,13 +72,21 @@ Friend Module TestHost
                                    timer.Start()
                                End Sub
         timer.Start()
+        m_Answering += 1
         Try
             action()
         Finally
+            m_Answering -= 1
             timer.Dispose()
         End Try
         If failure IsNot Nothing Then Throw New Exception("A reply failed: " & String.Join(" / ", texts), failure)
         Return texts
+    End Function
+
+    ''' <summary>A message box's message, else the window's caption.</summary>
+    Private Function TextOf(window As Form) As String
+        Dim message As FieldInfo = window.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(message Is Nothing, window.Text, CStr(message.GetValue(window)))
     End Function
 
     Friend ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
