@@ -3,10 +3,6 @@ Public Class DialogTests
     Private Const PersonData As String =
         "INSERT INTO T_FMS_Person VALUES ('100','Meier  ','meier@example.org'),('200','Schulz','schulz@example.org'),('300','Ohne Mail',NULL);"
 
-    Private Shared Function Rows(ds As TORTERIO.XMLStructure.TORTERIODataSource, sql As String) As String
-        Return String.Join("|", ds.RunQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) If(TypeOf v Is Boolean, -CInt(v), v)))))
-    End Function
-
     <Fact>
     Public Sub Automatic_sending_saves_the_changed_flags_and_cancel_writes_nothing()
         Dim ds = NewDatabase("INSERT INTO T_PM_EVROOT_MAP VALUES (1,'Brandschutz','Pruefung',0),(2,'Vertrag','Kuendigung',1),(3,'Aufzugsmanagement','wartung',0);")

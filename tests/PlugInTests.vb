@@ -145,9 +145,7 @@ Public Class PlugInTests
             menu.Items(0).PerformClick()
             mails.Rows(0).Cells("EMailCC").Value = "cc@example.org"
             Assert.Equal({"Daten wurden erfolgreich gespeichert."}, Answering(Sub() Find(Of Button)(container, "cmdSave").PerformClick(), OK))
-            Assert.Equal("1,1,0,cc@example.org|2,1,0,|3,1,0,|4,1,1,|5,1,1,|6,0,0,",
-                         String.Join("|", ds.RunQuery("SELECT ID, SendMail, IgnoreMail, EMailCC FROM T_PM_EMAIL ORDER BY ID").Rows.Cast(Of DataRow).
-                                             Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) If(TypeOf v Is Boolean, -CInt(v), v))))))
+            Assert.Equal("1,1,0,cc@example.org|2,1,0,|3,1,0,|4,1,1,|5,1,1,|6,0,0,", Rows(ds, "SELECT ID, SendMail, IgnoreMail, EMailCC FROM T_PM_EMAIL ORDER BY ID"))
 
             menu.Items(1).PerformClick()
             mails.Rows(0).Cells("EMailTO").Value = "neu@example.org"

@@ -44,6 +44,11 @@ Friend Module TestHost
         Return Find(Of TORTERIO.DataVisualizer)(container, "dvMail").MainGrid
     End Function
 
+    ''' <summary>The rows of a query, "|" between rows and "," between values, a Boolean as 1 or 0.</summary>
+    Friend Function Rows(ds As TORTERIODataSource, sql As String) As String
+        Return String.Join("|", ds.RunQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) If(TypeOf v Is Boolean, -CInt(v), v)))))
+    End Function
+
     Friend Function Column(Of T)(rows As DataGridView, name As String) As List(Of T)
         Return rows.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CType(r.Cells(name).Value, T)).ToList()
     End Function
