@@ -106,7 +106,7 @@ Public Class DialogTests
                           texts.Add(deputies.Rows.Count.ToString())
                           Find(Of TextBox)(f, "txtFilter").Text = "kur"
                           Wait(400)
-                          texts.Add(deputies.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible) & " " & Find(Of Label)(f, "lbAnzahl").Text)
+                          texts.Add(deputies.Rows.Count & " " & Find(Of Label)(f, "lbAnzahl").Text)
                           Find(Of TextBox)(f, "txtFilter").Text = ""
                           Wait(400)
                           texts.AddRange(Answering(Sub() ClickCell(deputies, 2, "colDelete"), Yes))

@@ -49,8 +49,8 @@ Friend Module TestHost
         Return String.Join("|", ds.RunQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) If(TypeOf v Is Boolean, -CInt(v), v)))))
     End Function
 
-    Friend Function Column(Of T)(rows As DataGridView, name As String) As List(Of T)
-        Return rows.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CType(r.Cells(name).Value, T)).ToList()
+    Friend Function Column(Of T)(view As DataGridView, name As String) As List(Of T)
+        Return view.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.Cells(name).Value, T)).ToList()
     End Function
 
     ''' <summary>
