@@ -19,7 +19,7 @@ Public Module Host
 
     ''' <summary>Opens the SQLite file, creating it from schema.sql when it is new, and registers it.</summary>
     Public Function OpenDatabase(fileName As String) As TORTERIODataSource
-        ' The host is German: the plug-in writes dates into SQL in the current culture.
+        ' The host is German.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Dim isNew As Boolean = Not File.Exists(fileName)
         Dim ds As New TORTERIODataSource(fileName)

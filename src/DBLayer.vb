@@ -122,7 +122,7 @@ Public Class DBLayer
                                    EmailVertretung As String, Datefrom As Date, DateTo As Date, GrundVertretung As String, Inaktiv As Boolean, EmailSendToUrsprungEmail As Boolean) As Boolean
     Try
       ' A new row has no AutoUID yet, so nothing is excluded from the check.
-      If KontrolleGueltigeEintraege(ds, PNRVertretung, Datefrom, DateTo, "") = True Then
+      If KontrolleGueltigeEintraege(ds, PNRVertretung.ToString.TrimEnd(";"), Datefrom, DateTo, "") = True Then
         Dim myIMngr As New BLL.InsertUpateManager(ds, "T_PM_EMAIL_SUBSTITUTE")
         ' Trailing semicolons are removed from the person numbers before storing.
         myIMngr.AddDataParameter("PNRFrom", PNRFrom.ToString.TrimEnd(";"))
@@ -177,8 +177,8 @@ Public Class DBLayer
         If AutoUIDAusschluss <> String.Empty Then Strwhere += "and autouid <> '" & Replace(AutoUIDAusschluss, "'", "''") & "' "
         ' Overlap test with both ends inclusive. An existing 01–10 and a new 10–15 clash because
         ' they share day 10.
-        Strwhere += "and not (convert(date,'" & Datefrom & "',103) > convert(date,dateto,103) or  convert(date,'" &
-                 DateTo & "',103) < convert(date,datefrom,103))" & vbCrLf
+        Strwhere += "and not (convert(date,'" & Datefrom.ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103) > convert(date,dateto,103) or  convert(date,'" &
+                 DateTo.ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103) < convert(date,datefrom,103))" & vbCrLf
         If ds.RunQuery(Strwhere).Rows.Count = 0 Then
           Return True
         Else

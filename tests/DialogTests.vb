@@ -83,6 +83,13 @@ Public Class DialogTests
         Assert.Equal("True:", check("200", #3/5/2026#, #3/6/2026#, "1"))
         Assert.Equal("True:", check("200", #4/5/2026#, #4/6/2026#, ""))
         Assert.Equal("True:", check("100", #3/5/2026#, #3/6/2026#, ""))
+        ' A deputy's PNR with a trailing ";" is checked as it is stored.
+        Dim inserted As Boolean
+        Dim messages As List(Of String) = Answering(Sub() inserted = GarlaRen.DBLayer.InsertEmailVertretung(ds, "100;", "", "200;", "", #3/5/2026#, #3/6/2026#, "", False, False), OK)
+        Assert.Equal(refused, inserted & ":" & String.Join("", messages))
+        ' In a month-first culture, 5 to 6 March still lies within 1 to 10 March.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Assert.Equal(refused, check("200", #3/5/2026#, #3/6/2026#, ""))
     End Sub
 
     <Fact>
