@@ -64,28 +64,30 @@ Public Class FVertretung
     End Sub
     Private Sub cmdPersauswahl_Click(sender As System.Object, e As System.EventArgs) Handles cmdPersauswahl.Click
         Try
-            Dim pSelector As New TORTERIO.BLL.Persons.PersonSelector(tbPNR.Text, 1, m_ds, "T_FMS_PERSON")
-            pSelector.ShowVirtuellePersonen = False
-            If pSelector.ShowSelector(Nothing) = DialogResult.OK Then
-                tbPNR.Text = pSelector.PNRs
-                tbIdent.Text = pSelector.Names
-                ' The address is looked up from the selected PNR. If it comes back empty, the add
-                ' button refuses the rule.
-                tbEmail.Text = TORTERIO.BLL.FMCommon.GetEmailFromPNR(m_ds, pSelector.PNRs, False, "")
-            End If
+            Using pSelector As New TORTERIO.BLL.Persons.PersonSelector(tbPNR.Text, 1, m_ds, "T_FMS_PERSON")
+                pSelector.ShowVirtuellePersonen = False
+                If pSelector.ShowSelector(Nothing) = DialogResult.OK Then
+                    tbPNR.Text = pSelector.PNRs
+                    tbIdent.Text = pSelector.Names
+                    ' The address is looked up from the selected PNR. If it comes back empty, the add
+                    ' button refuses the rule.
+                    tbEmail.Text = TORTERIO.BLL.FMCommon.GetEmailFromPNR(m_ds, pSelector.PNRs, False, "")
+                End If
+            End Using
         Catch ex As Exception
             LogHandler.ShowError(GetType(FVertretung), "Fehler bei der Personalauswahl " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub cmdPersauswahlVertretung_Click(sender As System.Object, e As System.EventArgs) Handles cmdPersauswahlVertretung.Click
         Try
-            Dim pSelector As New TORTERIO.BLL.Persons.PersonSelector(tbPNRVertretung.Text, 1, m_ds, "T_FMS_PERSON")
-            pSelector.ShowVirtuellePersonen = False
-            If pSelector.ShowSelector(Nothing) = DialogResult.OK Then
-                tbPNRVertretung.Text = pSelector.PNRs
-                tbIdentVertretung.Text = pSelector.Names
-                tbEmailVertretung.Text = TORTERIO.BLL.FMCommon.GetEmailFromPNR(m_ds, pSelector.PNRs, False, "")
-            End If
+            Using pSelector As New TORTERIO.BLL.Persons.PersonSelector(tbPNRVertretung.Text, 1, m_ds, "T_FMS_PERSON")
+                pSelector.ShowVirtuellePersonen = False
+                If pSelector.ShowSelector(Nothing) = DialogResult.OK Then
+                    tbPNRVertretung.Text = pSelector.PNRs
+                    tbIdentVertretung.Text = pSelector.Names
+                    tbEmailVertretung.Text = TORTERIO.BLL.FMCommon.GetEmailFromPNR(m_ds, pSelector.PNRs, False, "")
+                End If
+            End Using
         Catch ex As Exception
             LogHandler.ShowError(GetType(FVertretung), "Fehler bei der Personalauswahl (Vertretung) " & vbNewLine & ex.Message, ex)
         End Try

@@ -324,6 +324,7 @@ Public Class RKVViewMailPlugin
 
             End If
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(RKVViewMailPlugin), "Fehler beim Laden der Mailparameter!", ex)
         End Try
     End Sub
 
@@ -556,8 +557,9 @@ Public Class RKVViewMailPlugin
     End Sub
 
     Private Sub cmdAutoSend_Click(sender As Object, e As System.EventArgs) Handles cmdAutoSend.Click
-        Dim fr As New FAutoSend(m_datasource)
-        fr.ShowDialog()
+        Using fr As New FAutoSend(m_datasource)
+            fr.ShowDialog()
+        End Using
     End Sub
 
 
@@ -565,20 +567,21 @@ Public Class RKVViewMailPlugin
 
         Try
 
-            Dim fr As New FDate()
-            fr.datVon.Value = m_FilterDateFrom
-            fr.datTo.Value = m_FilterDateTo
-            fr.chkEnable.Checked = m_FilterDates
+            Using fr As New FDate()
+                fr.datVon.Value = m_FilterDateFrom
+                fr.datTo.Value = m_FilterDateTo
+                fr.chkEnable.Checked = m_FilterDates
 
 
-            ' The filter values change only when the dialog returns OK, and the list is reloaded
-            ' only then.
-            If fr.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                m_FilterDateFrom = fr.datVon.Value
-                m_FilterDateTo = fr.datTo.Value
-                m_FilterDates = fr.chkEnable.Checked
-                FillList()
-            End If
+                ' The filter values change only when the dialog returns OK, and the list is reloaded
+                ' only then.
+                If fr.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                    m_FilterDateFrom = fr.datVon.Value
+                    m_FilterDateTo = fr.datTo.Value
+                    m_FilterDates = fr.chkEnable.Checked
+                    FillList()
+                End If
+            End Using
 
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(RKVViewMailPlugin), "Fehler beim Filtern!", ex)
@@ -590,10 +593,11 @@ Public Class RKVViewMailPlugin
         Try
 
 
-            Dim frm As New FVertretung(m_datasource)
-            frm.StartPosition = FormStartPosition.CenterParent
-            frm.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
-            frm.ShowDialog()
+            Using frm As New FVertretung(m_datasource)
+                frm.StartPosition = FormStartPosition.CenterParent
+                frm.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                frm.ShowDialog()
+            End Using
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(RKVViewMailPlugin), "Fehler bei der Verwaltung der Vertretung " & vbCrLf & ex.Message, ex)
         End Try
