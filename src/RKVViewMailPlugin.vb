@@ -4,7 +4,7 @@ Imports TORTERIO.XMLStructure
 Imports System.Data.Common
 
 <TORTERIO.PlugInLib.PlugInInfoAttribute("RKVViewMailPlugin", True, "", False, "", True),
- TORTERIO.PlugInLib.SecurityInfoAttribute("ProcessMail")>
+ TORTERIO.PlugInLib.SecurityInfoAttribute(RKVViewMailPlugin.ProvidedName)>
 Public Class RKVViewMailPlugin
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
