@@ -341,7 +341,7 @@ Public Class RKVViewMailPlugin
         Try
 
 
-            Dim ObjectList() As String = New [String]() {"000000-000-000"}
+            Dim ObjectList() As String = {"000000-000-000"}
 
             Dim SelectedObjects As String = ""
             Dim SQL As String = ""
@@ -428,7 +428,7 @@ Public Class RKVViewMailPlugin
     End Sub
 
     Private Sub UpdateReportWindows()
-        Dim ObjectList() As String = New [String]() {"000000-000-000"}
+        Dim ObjectList() As String = {"000000-000-000"}
         Dim SelectedObjects As String = ""
         Dim SQL As String = GetCurrentIds()
 
@@ -440,7 +440,7 @@ Public Class RKVViewMailPlugin
     End Sub
 
     Private Sub ArrangeReportWindows(sender As Object, e As EventArgs)
-        Dim reportScreen As System.Windows.Forms.Screen = Screen.FromHandle((CType(sender, FReports)).Handle)
+        Dim reportScreen As System.Windows.Forms.Screen = Screen.FromHandle(CType(sender, FReports).Handle)
         ' Splits the screen's working area evenly among all open report windows, e.g. 1920 / 3 =
         ' 640 pixels each, placed side by side from the left edge.
         Dim Width As Integer = reportScreen.WorkingArea.Width / m_ReportWindows.Count
@@ -512,7 +512,7 @@ Public Class RKVViewMailPlugin
             For Each CText As String In ColString.Split(";"c)
                 Dim WidthStrings() As String = CText.Split("="c)
                 If WidthStrings(0) <> String.Empty Then
-                    If (dvMail.MainGrid.Columns.Contains(WidthStrings(0))) Then
+                    If dvMail.MainGrid.Columns.Contains(WidthStrings(0)) Then
                         dvMail.MainGrid.Columns(WidthStrings(0)).Width = CInt(WidthStrings(1))
                     End If
                 End If
