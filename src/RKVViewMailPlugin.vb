@@ -528,7 +528,6 @@ Public Class RKVViewMailPlugin
 
         ' Select Message Template
         Dim template As String = DBLayer.SelectTemplate(m_datasource, ID)
-        Dim mailmessage As New System.Net.Mail.MailMessage
         Dim message As String = ""
         If template <> String.Empty Then
             If System.IO.File.Exists(template) Then
