@@ -122,12 +122,12 @@ Public Class DBLayer
                                    EmailVertretung As String, Datefrom As Date, DateTo As Date, GrundVertretung As String, Inaktiv As Boolean, EmailSendToUrsprungEmail As Boolean) As Boolean
     Try
       ' A new row has no AutoUID yet, so nothing is excluded from the check.
-      If KontrolleGueltigeEintraege(ds, PNRVertretung.ToString.TrimEnd(";"), Datefrom, DateTo, "") = True Then
+      If KontrolleGueltigeEintraege(ds, PNRVertretung.TrimEnd(";"), Datefrom, DateTo, "") = True Then
         Dim myIMngr As New BLL.InsertUpateManager(ds, "T_PM_EMAIL_SUBSTITUTE")
         ' Trailing semicolons are removed from the person numbers before storing.
-        myIMngr.AddDataParameter("PNRFrom", PNRFrom.ToString.TrimEnd(";"))
+        myIMngr.AddDataParameter("PNRFrom", PNRFrom.TrimEnd(";"))
         myIMngr.AddDataParameter("EmailFrom", EmailFrom)
-        myIMngr.AddDataParameter("PNRVertretung", PNRVertretung.ToString.TrimEnd(";"))
+        myIMngr.AddDataParameter("PNRVertretung", PNRVertretung.TrimEnd(";"))
         myIMngr.AddDataParameter("EmailVertretung", EmailVertretung)
         myIMngr.AddDataParameter("DateFrom", Datefrom)
         myIMngr.AddDataParameter("DateTo", DateTo)
