@@ -64,15 +64,15 @@ Public Class DBLayer
   End Function
 
   Friend Shared Function SelectTemplate(ByVal ds As TORTERIODataSource, ByVal id As Integer) As String
-    Dim SQLStr As String
+    Dim Template As String
     Dim query As String = "SELECT Template FROM T_PM_EMAIL WHERE ID=" & id
     ' A NULL template is returned as an empty string.
     If Not IsDBNull(ds.GetValue(query)) Then
-      SQLStr = ds.GetValue(query).ToString
+      Template = ds.GetValue(query).ToString
     Else
-      SQLStr = ""
+      Template = ""
     End If
-    Return SQLStr
+    Return Template
   End Function
 
   Public Shared Function GetEmailVertretungsdaten(ByVal ds As TORTERIODataSource, ShowAlle As Boolean) As DataTable
